@@ -136,9 +136,8 @@ Friend Class eTest_CheckDC_High
                 ErrorHandler("AioOutputDoBit", ret)
             Else
                 m_AlarmBit = InitDlg.m_AlarmBit
+                TextInf.Text = "リミット・アラーム設定が正常終了しました。" & vbCrLf
             End If
-
-            TextInf.Text = "リミット・アラーム設定が正常終了しました。" & vbCrLf
         Else
             TextInf.Text = "リミット・アラーム設定をキャンセルしました。" & vbCrLf
         End If
