@@ -50,6 +50,11 @@ Friend Class Config
     End Sub
 
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
+        ' An empty or non-numeric bit or limit keeps the dialog open, as the caller converts the limits on OK.
+        If Not IsNumeric(TextDoBit.Text) Or Not IsNumeric(TextUpperLimit.Text) Or Not IsNumeric(TextLowerLimit.Text) Then
+            Exit Sub
+        End If
+
         ' アラーム設定
         If CheckEnableAlarm.Checked Then
             m_AlarmEnable = True
@@ -63,7 +68,6 @@ Friend Class Config
             m_AlarmEdge = 1
         End If
 
-        ' Empty or non-numeric text throws here, so DialogResult is never set to OK.
         m_AlarmBit = CShort(TextDoBit.Text)
 
         Me.DialogResult = Windows.Forms.DialogResult.OK

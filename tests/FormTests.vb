@@ -110,6 +110,22 @@ Public Class FormTests
         Assert.Equal("-7.500V", Form.LabelLow.Text)
         Assert.Equal("リミット・アラーム設定が正常終了しました。" & vbCrLf, Form.TextInf.Text)
 
+        ' An empty bit or a non-numeric limit keeps the dialog open instead of throwing.
+        Dim StaysOpen As Boolean
+        Configure(Sub(Dlg)
+                      Try
+                          Dlg.TextDoBit.Text = ""
+                          Dlg.ButtonOK.PerformClick()
+                          Dlg.TextDoBit.Text = "0"
+                          Dlg.TextUpperLimit.Text = "x"
+                          Dlg.ButtonOK.PerformClick()
+                          StaysOpen = Dlg.DialogResult = DialogResult.None
+                      Finally
+                          Dlg.ButtonCancel.PerformClick()
+                      End Try
+                  End Sub)
+        Assert.True(StaysOpen)
+
         Configure(Sub(Dlg)
                       Dlg.TextDoBit.Text = "9"
                       Dlg.ButtonOK.PerformClick()
