@@ -297,6 +297,10 @@ Friend Class eTest_CheckDC_High
         '描画領域作成
         Pen = New Pen(Color.Red, 1)
         Bmp = New Bitmap(Graph.Size.Width, Graph.Size.Height)
+        ' The previous tick's image is released before the new one replaces it.
+        If Not Graph.Image Is Nothing Then
+            Graph.Image.Dispose()
+        End If
         Graph.Image = Bmp
         G = Graphics.FromImage(Graph.Image)
         ' This is horizontal pixels per sample: 220 / 1000 = 0.22.

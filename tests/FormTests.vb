@@ -150,6 +150,10 @@ Public Class FormTests
         WaitFor(Function() Form.LabelStatus.Text = "フリーランモード(上限値オーバー)", 3)
         Assert.Equal("フリーランモード(上限値オーバー)", Form.LabelStatus.Text)
         Assert.True(HasPixel(Color.Red, 0, Form.Graph.Width - 1))
+        ' Each tick releases the image that the new one replaces.
+        Dim Drawn As Image = Form.Graph.Image
+        WaitFor(Function() Form.Graph.Image IsNot Drawn, 1)
+        Assert.Throws(Of ArgumentException)(Function() Drawn.Width)
 
         WriteInput("-12")
         Form.ButtonInit.PerformClick()
