@@ -182,7 +182,6 @@ Friend Class eTest_CheckDC_High
     End Sub
 
     Private Sub ButtonStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonStart.Click
-        Dim StrS As New StringBuilder()
         Dim TempLastPos As Integer
         Dim ret As Integer
 
