@@ -394,7 +394,7 @@ Friend Class eTest_CheckDC_High
 
                         'ポストトリガ開始位置表示
                         temp_pos = CInt(m_Duty * m_TotalSamplingTimes / 100)
-                        temp_str = "ポストトリガ開始位置：" & CType(temp_pos, String)
+                        temp_str = "ポストトリガ開始位置：" & temp_pos
                         PrintLine(1, temp_str)
 
                         'データ出力
